@@ -52,6 +52,8 @@ Public Class frmConsulta
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
+        If tipoCampo Is Nothing Then Exit Sub
+
         Dim campo As String = cboCampo.Text
         Dim parametro As String = cboParametro.Text
         Dim tipo As String = tipoCampo.ToString()

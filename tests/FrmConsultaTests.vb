@@ -39,8 +39,9 @@ Public Class FrmConsultaTests
     <InlineData("Nome", "Contém", "a D'Á", "Carla D'Ávila")>
     <InlineData("Nome", "Começa com", "D", "Daniel Rocha")>
     <InlineData("Nome", "Termina em", "s", "Elisa Santos")>
-    <InlineData("Nome", "=", "Bruno Lima", "Bruno Lima")>
+    <InlineData("Nome", "=", "Carla D'Ávila", "Carla D'Ávila")>
     <InlineData("Idade", ">=", "45", "Bruno Lima|Daniel Rocha")>
+    <InlineData("", "", "", "Ana Souza|Bruno Lima|Carla D'Ávila|Daniel Rocha|Elisa Santos")>
     Public Sub PesquisarMostraSoOsClientesQueAtendem(ByVal campo As String, ByVal parametro As String, ByVal valor As String, ByVal esperados As String)
         Using form = Mostra()
             form.cboCampo.SelectedItem = campo
