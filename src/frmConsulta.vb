@@ -2,7 +2,7 @@ Public Class frmConsulta
 
     Dim tipoCampo As Type
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmConsulta_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim ds As New DataSet
         ds = ConsultaNet.BLL.ClienteBLL.getClientes("Select * from Clientes")
 
