@@ -3,13 +3,13 @@ Public Class frmConsulta
     Dim tipoCampo As Type
 
     Private Sub frmConsulta_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim ds As New DataSet
+        Dim ds As DataSet
         ds = ConsultaNet.BLL.ClienteBLL.getClientes("Select * from Clientes")
 
         cboCampo.Items.Clear()
 
         For i As Integer = 0 To ds.Tables(0).Columns.Count - 1
-            cboCampo.Items.Add(ds.Tables(0).Columns(i).ColumnName.ToString())
+            cboCampo.Items.Add(ds.Tables(0).Columns(i).ColumnName)
         Next
 
         gdvConsulta.AutoGenerateColumns = True
@@ -17,8 +17,6 @@ Public Class frmConsulta
     End Sub
 
     Private Sub cboCampo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboCampo.SelectedIndexChanged
-        Dim ds As New DataSet
-
         tipoCampo = gdvConsulta.Columns(cboCampo.SelectedIndex).ValueType
 
         If tipoCampo.ToString() = "System.Int32" Then
@@ -58,7 +56,7 @@ Public Class frmConsulta
         Dim parametro As String = cboParametro.Text
         Dim tipo As String = tipoCampo.ToString()
         Dim valor As String = txtValor.Text
-        Dim ds As New DataSet
+        Dim ds As DataSet
 
         If tipo = "System.String" Then
             If parametro = "Contém" Then
