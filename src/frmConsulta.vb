@@ -64,10 +64,6 @@ Public Class frmConsulta
                 valor = "'%" + valor.Replace("'", "''") + "%'"
             End If
 
-            If parametro = "=" Then
-                valor = "" + valor + ""
-            End If
-
             If parametro = "Começa com" Then
                 parametro = "Like "
                 valor = "'" + valor.Replace("'", "''") + "%'"
